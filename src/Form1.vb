@@ -18,8 +18,8 @@ Public Class Form1
             ElseIf akce = "dlgPATH" Then
                 vyberSlozku()
             Else
-                SaveSetting("KSW", "DLG", "HOTOVO", "ANO")
                 SaveSetting("KSW", "DLG", "CESTA", "STORNO")
+                SaveSetting("KSW", "DLG", "HOTOVO", "ANO")
                 End
             End If
         Catch ex As Exception
