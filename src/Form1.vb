@@ -57,8 +57,8 @@ Public Class Form1
     Private Sub dlgOpenFile()
         Try
             SaveSetting("KSW", "DLG", "HOTOVO", "NE")
-            ' STORNO is preset so that an exit before the result is written leaves a cancel
-            ' marker.
+            ' STORNO is preset so that a cancel, or an exit before the result is written, leaves
+            ' a cancel marker.
             SaveSetting("KSW", "DLG", "CESTA", "STORNO")
             cmDLGopen.Title = GetSetting("KSW", "DLG", "TITULEK", "")
             cmDLGopen.Filter = GetSetting("KSW", "DLG", "FILTR", "")
@@ -66,10 +66,9 @@ Public Class Form1
             ' the caller's name, or empty.
             cmDLGopen.FileName = GetSetting("KSW", "DLG", "VYCHOZICESTA", "")
             cmDLGopen.InitialDirectory = GetSetting("KSW", "DLG", "VYCHOZISLOZKA", "")
-            cmDLGopen.ShowDialog()
             ' The path is written before HOTOVO becomes ANO, so the caller never reads ANO with an
             ' old path.
-            SaveSetting("KSW", "DLG", "CESTA", cmDLGopen.FileName)
+            If cmDLGopen.ShowDialog() = Windows.Forms.DialogResult.OK Then SaveSetting("KSW", "DLG", "CESTA", cmDLGopen.FileName)
             SaveSetting("KSW", "DLG", "HOTOVO", "ANO")
             End
         Catch
@@ -91,8 +90,7 @@ Public Class Form1
             cmDLGsave.Filter = GetSetting("KSW", "DLG", "FILTR", "")
             cmDLGsave.FileName = GetSetting("KSW", "DLG", "VYCHOZICESTA", "")
             cmDLGsave.InitialDirectory = GetSetting("KSW", "DLG", "VYCHOZISLOZKA", "")
-            cmDLGsave.ShowDialog()
-            SaveSetting("KSW", "DLG", "CESTA", cmDLGsave.FileName)
+            If cmDLGsave.ShowDialog() = Windows.Forms.DialogResult.OK Then SaveSetting("KSW", "DLG", "CESTA", cmDLGsave.FileName)
             SaveSetting("KSW", "DLG", "HOTOVO", "ANO")
             End
         Catch
@@ -114,8 +112,7 @@ Public Class Form1
             ' above the tree.
             cmDLGpath.Description = GetSetting("KSW", "DLG", "TITULEK", "")
             cmDLGpath.SelectedPath = GetSetting("KSW", "DLG", "VYCHOZISLOZKA", "")
-            cmDLGpath.ShowDialog()
-            SaveSetting("KSW", "DLG", "CESTA", cmDLGpath.SelectedPath)
+            If cmDLGpath.ShowDialog() = Windows.Forms.DialogResult.OK Then SaveSetting("KSW", "DLG", "CESTA", cmDLGpath.SelectedPath)
             SaveSetting("KSW", "DLG", "HOTOVO", "ANO")
             End
         Catch
